@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="playrecording.aspx.vb" Inherits="admin_remotesessions_playrecording" ViewStateEncryptionMode="Always" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="playrecording.aspx.vb" Inherits="admin_remotesessions_playrecording" ViewStateEncryptionMode="Always" %>
 
 <!DOCTYPE html>
 

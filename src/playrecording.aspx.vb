@@ -52,6 +52,7 @@ Public Class admin_remotesessions_playrecording
                 Dim RemoteConnectionType As String = dr("RemoteConnectionType").ToString
 
                 Dim GatewayURL As String = SystemSetting.QueryGatewayURL(dr("SiteID").ToString)
+                Session("GatewayURL") = GatewayURL
 
                 SessionFolder = Session("RecordingFolder")
                 FolderBasePath = Server.MapPath("~")
