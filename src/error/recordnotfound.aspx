@@ -1,0 +1,2 @@
+<%@ Page Language="VB" %>
+<html><body>The record was not found. <%= HttpUtility.HtmlEncode(Session("FunctionCall")) %></body></html>
