@@ -38,7 +38,7 @@
         function PopulateFields() {
 
             var FileName = document.getElementById('<%=FileNameField.ClientID %>').value;
-            var RemoteConnectionType = document.getElementById('<%=RemoteConnectionTypField.ClientID %>').value;
+            var RemoteConnectionType = document.getElementById('<%=RemoteConnectionTypeField.ClientID %>').value;
 
             var GatewayURL = '<% =Session("GatewayURL") %>';
 
@@ -60,7 +60,7 @@
         </telerik:RadAjaxManager>
                       
         <asp:HiddenField ID="FileNameField" runat="server" Value="" />
-        <asp:HiddenField ID="RemoteConnectionTypField" runat="server" Value="" />
+        <asp:HiddenField ID="RemoteConnectionTypeField" runat="server" Value="" />
     </form>
 </body>
 </html>

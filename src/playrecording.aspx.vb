@@ -11,7 +11,7 @@ Public Class admin_remotesessions_playrecording
     Protected WithEvents RadScriptManager1 As Telerik.Web.UI.RadScriptManager
     Protected WithEvents RadAjaxManager1 As Telerik.Web.UI.RadAjaxManager
     Protected WithEvents FileNameField As System.Web.UI.WebControls.HiddenField
-    Protected WithEvents RemoteConnectionTypField As System.Web.UI.WebControls.HiddenField
+    Protected WithEvents RemoteConnectionTypeField As System.Web.UI.WebControls.HiddenField
     Protected WithEvents form1 As System.Web.UI.HtmlControls.HtmlForm
 
 
@@ -72,7 +72,7 @@ Public Class admin_remotesessions_playrecording
 
                 ' Store the values in hidden fields for the JS function PopulateFields();
                 FileNameField.Value = FileName
-                RemoteConnectionTypField.Value = RemoteConnectionType
+                RemoteConnectionTypeField.Value = RemoteConnectionType
             Next
         End If
 

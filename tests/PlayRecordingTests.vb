@@ -19,7 +19,7 @@ Public Class PlayRecordingTests
         Assert.Contains("Session Recordings", Html)
         Assert.Contains("<style type=""text/css"">body", Html)
         Assert.Contains("id=""FileNameField"" name=""FileNameField"" value=""ssh-session-2.guac""", Html)
-        Assert.Contains("name=""RemoteConnectionTypField"" value=""SSH""", Html)
+        Assert.Contains("name=""RemoteConnectionTypeField"" value=""SSH""", Html)
         Assert.Contains("var GatewayURL = 'https://localhost:7273/';", Html)
     End Sub
 
