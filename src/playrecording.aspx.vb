@@ -38,10 +38,9 @@ Public Class admin_remotesessions_playrecording
         Dim FolderBasePath As String
         Dim SessionFolder As String
 
-        Dim dt As New DataTable
-        dt = SessionRecording.QuerySessionRecordings(Request.QueryString("SessionRecordingID"))
+        Dim dt As DataTable = SessionRecording.QuerySessionRecordings(Request.QueryString("SessionRecordingID"))
         If dt.Rows.Count = 0 Then
-            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString
+            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name
             ' endResponse False lets execution continue, so dt.Dispose below still runs.
             Response.Redirect("/error/recordnotfound.aspx", False)
         Else
@@ -66,7 +65,7 @@ Public Class admin_remotesessions_playrecording
                     SessionFolder = FolderBasePath & "hosts\gateway\" & SessionFolder
                 End If
 
-                Dim RecordingFolder As String = SessionFolder & FileName.ToString
+                Dim RecordingFolder As String = SessionFolder & FileName
 
                 RecordingFolder = RecordingFolder.Replace("/", "\")
 
